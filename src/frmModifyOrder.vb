@@ -1,0 +1,158 @@
+Imports ClosedXML.Excel
+Imports System.IO
+
+Public Class frmModifyOrder
+    Public Property OrderNumber As String = ""
+    Public Property LoadNumber As String = ""
+    Public Property FilePath As String = ""
+    Public Property CustomerName As String = ""
+    Public Property PalletCount As Integer = 0
+    Public Property LiftCount As Integer = 0
+    Public Property isSkid As Boolean = False
+    Public Property IsXDock As Boolean = False
+
+    Private Sub frmModifyOrder_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        lblCustomer.Text = CustomerName
+        lblOrderNum.Text = OrderNumber
+        txtPallet.Text = PalletCount.ToString()
+        txtLift.Text = LiftCount.ToString()
+        rbLoscam.Checked = Not isSkid
+        rbSkid.Checked = isSkid
+        chkXDock.Checked = IsXDock
+        Me.Text = "Modify Order - " & OrderNumber
+    End Sub
+
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        Dim newPallets As Integer
+        ' Non-numeric and negative input is rejected; MaxLength 4 keeps typed values at 9999 or
+        ' less.
+        If Not Integer.TryParse(txtPallet.Text, newPallets) OrElse newPallets < 0 Then
+            MessageBox.Show("Invalid Pallet Count.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        Dim newLifts As Integer
+        If Not Integer.TryParse(txtLift.Text, newLifts) OrElse newLifts < 0 Then
+            MessageBox.Show("Invalid Lift Count.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+
+        If String.IsNullOrEmpty(FilePath) OrElse Not File.Exists(FilePath) Then
+            MessageBox.Show("File path missing or invalid.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+
+        Try
+            Using wb As New XLWorkbook(FilePath)
+                Dim ws As IXLWorksheet = GetTodayWorksheet(wb)
+                If ws Is Nothing Then
+                    MessageBox.Show("Today's worksheet not found.", "Error")
+                    Return
+                End If
+
+                Dim orderUpdated As Boolean = False
+                Dim lastRow As Integer = ws.LastRowUsed().RowNumber()
+
+                For r As Integer = 1 To lastRow
+                    Dim loadCell = ws.Cell(r, FindColumn(ws.Row(1), "Load #"))
+                    If loadCell.IsMerged() AndAlso loadCell.MergedRange() IsNot Nothing Then
+                        Dim currLoad = CleanNumber(loadCell.MergedRange().FirstCell().Value)
+                    Else
+                        Dim currLoad = CleanNumber(loadCell.Value)
+                    End If
+                    ' Match OrderNumber
+                    Dim currOrder = ws.Cell(r, 40).GetString().Trim()
+                    ' Matching is exact and case-sensitive after trimming the cell. Only the first
+                    ' matching row is changed; later duplicates stay as they were.
+                    If currOrder = OrderNumber Then
+                        ' Rewriting the order number drops any spaces the cell had around it.
+                        ws.Cell(r, 40).Value = OrderNumber
+                        ws.Cell(r, 41).Value = newPallets
+                        ws.Cell(r, 42).Value = newLifts
+                        ws.Cell(r, 43).Value = If(rbLoscam.Checked, "Loscam", "Skid")
+                        ' An empty string clears the cross-dock mark.
+                        ws.Cell(r, 44).Value = If(chkXDock.Checked, "X", "")
+                        orderUpdated = True
+                        Exit For
+                    End If
+                Next
+
+                ' The workbook is saved only when a row changed; otherwise the edits are dropped
+                ' when the Using block disposes it.
+                If orderUpdated Then
+                    wb.Save()
+                    MessageBox.Show("Order updated successfully!", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Me.DialogResult = DialogResult.OK
+                    Me.Close()
+                Else
+                    MessageBox.Show("Order not found in the file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+            End Using
+
+            ' Refreshing happens after the workbook is disposed, so the other screens reload from
+            ' the closed file.
+            If Me.Owner IsNot Nothing AndAlso TypeOf Me.Owner Is frmLoadOrders Then
+                DirectCast(Me.Owner, frmLoadOrders).LoadOrdersForCurrentLoad()
+            End If
+            For Each frm As Form In Application.OpenForms
+                If TypeOf frm Is frmDockFlow Then
+                    DirectCast(frm, frmDockFlow).LoadAllLoadPlans()
+                End If
+            Next
+
+        Catch ex As Exception
+            MessageBox.Show("Save failed: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Function GetTodayWorksheet(wb As XLWorkbook) As IXLWorksheet
+        ' Sheets are named by local day and month, e.g. 5 March gives "05.03", so after midnight a
+        ' different sheet is looked up.
+        Dim name As String = Date.Today.ToString("dd.MM")
+        Try
+            ' Worksheet throws when no sheet has that name; the catch turns that into Nothing.
+            Return wb.Worksheet(name)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    Private Function FindHeaderRow(ws As IXLWorksheet) As Integer
+        ' Only the first 25 rows of column A are searched; 0 means no header was found.
+        For r = 1 To 25
+            Dim t As String = ws.Cell(r, 1).GetString()
+            If t.IndexOf("Del", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
+               t.IndexOf("Order", StringComparison.OrdinalIgnoreCase) >= 0 Then
+                Return r
+            End If
+        Next
+        Return 0
+    End Function
+
+    Private Function FindColumn(headerRow As IXLRow, text As String) As Integer
+        ' Substring match, case-insensitive, first hit wins. When nothing matches in 60 columns it
+        ' falls back to column 1.
+        For c = 1 To 60
+            Dim h As String = headerRow.Cell(c).GetString()
+            If h.IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                Return c
+            End If
+        Next
+        Return 1
+    End Function
+
+    ''' <summary>
+    ''' Null or blank gives "0". Otherwise only digits are kept, so "L-102" gives "102" and "abc"
+    ''' gives "".
+    ''' </summary>
+    Private Function CleanNumber(val As Object) As String
+        If val Is Nothing Then Return "0"
+        Dim s As String = val.ToString().Trim()
+        If s = "" Then Return "0"
+        Return New String(s.Where(AddressOf Char.IsDigit).ToArray())
+    End Function
+
+End Class
