@@ -16,7 +16,10 @@ Partial Public Class frmDockFlow
     Friend WithEvents chkPickStatus As CheckBox
     Friend WithEvents lstLoadPlan As ListBox
 
-    Private Sub mnuAbout_Click(sender As Object, e As EventArgs)
+    ' The pick status of each load (CleanNumber of LoadNo) that the last refresh read.
+    Private PickStatusByLoad As New Dictionary(Of String, String)
+
+    Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
         MessageBox.Show("DockFlow" & vbCrLf & vbCrLf &
                         "© 2026 DockFlow - Created by Jane Doe " & vbCrLf &
                         "Developed for efficiency & accuracy" & vbCrLf & vbCrLf &
@@ -26,11 +29,11 @@ Partial Public Class frmDockFlow
                         MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub mnuSettings_Click(sender As Object, e As EventArgs)
+    Private Sub mnuSettings_Click(sender As Object, e As EventArgs) Handles mnuSettings.Click
         frmSettings.Show()
     End Sub
 
-    Private Sub btnModify_Click(sender As Object, e As EventArgs)
+    Private Sub btnModify_Click(sender As Object, e As EventArgs) Handles btnModify.Click
         ' The double-click handler ignores sender and e, so it can be called with Nothing to open
         ' the selected load.
         lstLoadPlan_DoubleClick(Nothing, Nothing)
@@ -41,7 +44,7 @@ Partial Public Class frmDockFlow
         LoadAllLoadPlans()
     End Sub
 
-    Private Sub btnSingleRun_Click(sender As Object, e As EventArgs)
+    Private Sub btnSingleRun_Click(sender As Object, e As EventArgs) Handles btnSingleRun.Click
         ' Step 1: Collect & validate inputs
         Dim orderNo As String = txtOrder.Text.Trim()
         Dim pallets As String = txtPallet.Text.Trim()
@@ -156,7 +159,7 @@ Partial Public Class frmDockFlow
         Return result
     End Function
 
-    Private Sub btnRefresh_Click(sender As Object, e As EventArgs)
+    Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         ' The cursor is reset in Finally so a failed refresh does not leave the wait cursor
         ' showing. The exception itself is not caught here.
         Me.Cursor = Cursors.WaitCursor
@@ -317,7 +320,7 @@ Partial Public Class frmDockFlow
 
     Public Sub UpdateLoadStatus(loadNumber As Integer, dockNumber As Integer, isDespatched As Boolean)
         ' 1. Find the matching item in the ListBox
-        Dim loadPrefix As String = "LOAD " & loadNumber & " -"
+        Dim loadPrefix As String = "LOAD " & CStr(loadNumber).PadLeft(3) & " -"
         Dim lstIndex As Integer = -1
 
         For i As Integer = 0 To lstLoadPlan.Items.Count - 1
@@ -334,7 +337,7 @@ Partial Public Class frmDockFlow
         Dim originalText As String = lstLoadPlan.Items(lstIndex).ToString().Trim()
 
         ' 3. Remove the load header part (e.g., "LOAD 254 -")
-        Dim headerPrefix As String = "LOAD " & loadNumber & " -"
+        Dim headerPrefix As String = loadPrefix
         ' Cutting by the prefix length holds because the StartsWith test above matched this same
         ' prefix, differing at most in letter case.
         Dim restOfText As String = originalText.Substring(headerPrefix.Length).Trim()
@@ -426,25 +429,25 @@ Partial Public Class frmDockFlow
         Return $" - {invPart}- {conPart}- {labPart}- {manPart}- {loscamPart}- {despPart}{dockPart}"
     End Function
 
-    Private Sub btnInvoiced_Click(sender As Object, e As EventArgs)
+    Private Sub btnInvoiced_Click(sender As Object, e As EventArgs) Handles btnInvoiced.Click
         ' Columns 48–52 are AV–AZ. Each button flips its own column between the done word and the
         ' to-do word.
         ToggleStatus(48, "Invoiced", "To Invoice")
     End Sub
 
-    Private Sub btnConsign_Click(sender As Object, e As EventArgs)
+    Private Sub btnConsign_Click(sender As Object, e As EventArgs) Handles btnConsign.Click
         ToggleStatus(49, "Consigned", "To Consign")
     End Sub
 
-    Private Sub btnLabeled_Click(sender As Object, e As EventArgs)
+    Private Sub btnLabeled_Click(sender As Object, e As EventArgs) Handles btnLabeled.Click
         ToggleStatus(50, "Labeled", "To Label")
     End Sub
 
-    Private Sub btnManifested_Click(sender As Object, e As EventArgs)
+    Private Sub btnManifested_Click(sender As Object, e As EventArgs) Handles btnManifested.Click
         ToggleStatus(51, "Manifested", "To Manifest")
     End Sub
 
-    Private Sub btnLoscam_Click(sender As Object, e As EventArgs)
+    Private Sub btnLoscam_Click(sender As Object, e As EventArgs) Handles btnLoscam.Click
         ToggleStatus(52, "Loscam", "To Loscam")
     End Sub
 
@@ -489,32 +492,40 @@ Partial Public Class frmDockFlow
             ' Refresh and reselect the current load
             RefreshAndReselectCurrentLoad()
 
+            ' When the five steps of the load are done and it still reads To Despatch, BA is set.
+            If lstLoadPlan.SelectedIndex >= 0 Then
+                Dim parts = lstLoadPlan.SelectedItem.ToString().Split(New String() {" - "}, StringSplitOptions.None)
+                If parts.Length >= 8 AndAlso Not parts.Skip(2).Take(5).Any(AddressOf IsToDoStatus) AndAlso parts(7).Trim() = "To Despatch" Then
+                    SetDespatchedIfNeeded(lstLoadPlan.SelectedIndex, True)
+                End If
+            End If
+
         Catch ex As Exception
             MessageBox.Show("Error toggling status: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub btn13_Click(sender As Object, e As EventArgs)
+    Private Sub btn13_Click(sender As Object, e As EventArgs) Handles btn13.Click
         AssignDock("13")
     End Sub
 
-    Private Sub btn14_Click(sender As Object, e As EventArgs)
+    Private Sub btn14_Click(sender As Object, e As EventArgs) Handles btn14.Click
         AssignDock("14")
     End Sub
 
-    Private Sub btn15_Click(sender As Object, e As EventArgs)
+    Private Sub btn15_Click(sender As Object, e As EventArgs) Handles btn15.Click
         AssignDock("15")
     End Sub
 
-    Private Sub btn16_Click(sender As Object, e As EventArgs)
+    Private Sub btn16_Click(sender As Object, e As EventArgs) Handles btn16.Click
         AssignDock("16")
     End Sub
 
-    Private Sub btn17_Click(sender As Object, e As EventArgs)
+    Private Sub btn17_Click(sender As Object, e As EventArgs) Handles btn17.Click
         AssignDock("17")
     End Sub
 
-    Private Sub btn18_Click(sender As Object, e As EventArgs)
+    Private Sub btn18_Click(sender As Object, e As EventArgs) Handles btn18.Click
         AssignDock("18")
     End Sub
 
@@ -601,7 +612,7 @@ Partial Public Class frmDockFlow
         Return statusText.Trim().StartsWith("To ", StringComparison.OrdinalIgnoreCase)
     End Function
 
-    Private Sub PasteDailyUpdateToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PasteDailyUpdateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PasteDailyUpdateToolStripMenuItem.Click
         frmDailyUpdates.Show()
     End Sub
 
@@ -666,7 +677,7 @@ Partial Public Class frmDockFlow
         End Try
     End Sub
 
-    Private Sub btnRefresh3_Click(sender As Object, e As EventArgs)
+    Private Sub btnRefresh3_Click(sender As Object, e As EventArgs) Handles btnRefresh3.Click
         Me.Cursor = Cursors.WaitCursor
         Try
             chkPickStatus.Checked = True
@@ -678,7 +689,7 @@ Partial Public Class frmDockFlow
         End Try
     End Sub
 
-    Private Sub btnRefresh2_Click_1(sender As Object, e As EventArgs)
+    Private Sub btnRefresh2_Click_1(sender As Object, e As EventArgs) Handles btnRefresh2.Click
         Me.Cursor = Cursors.WaitCursor
         Try
             chkPickStatus.Checked = True
@@ -690,7 +701,7 @@ Partial Public Class frmDockFlow
         End Try
     End Sub
 
-    Private Sub lstLoadPlan_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lstLoadPlan_DoubleClick(sender As Object, e As EventArgs) Handles lstLoadPlan.DoubleClick
         If lstLoadPlan.SelectedItem Is Nothing Then Return
 
         Dim parts = lstLoadPlan.SelectedItem.ToString().Split(New String() {" - "}, StringSplitOptions.None)
@@ -748,6 +759,100 @@ Partial Public Class frmDockFlow
         Return False
     End Function
 
-    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Public Sub LoadAllLoadPlans()
+        lstLoadPlan.Items.Clear()
+        BoldIndexes.Clear()
+
+        Dim settingsPath As String = Path.Combine(Application.StartupPath, "Settings.xml")
+        If Not File.Exists(settingsPath) Then Return
+        Dim doc As New XmlDocument()
+        doc.Load(settingsPath)
+        Dim loadFiles As XmlNode = doc.SelectSingleNode("//LoadFiles")
+        If loadFiles Is Nothing Then Return
+
+        ' Each child of <LoadFiles> is a carrier: its name is the keyword, its text the load file.
+        For Each carrierNode As XmlNode In loadFiles.SelectNodes("*")
+            Dim carrier As String = carrierNode.Name
+            Dim filePath As String = carrierNode.InnerText.Trim()
+            If filePath = "" OrElse Not File.Exists(filePath) Then Continue For
+
+            Try
+                Using wb As New XLWorkbook(filePath)
+                    Dim ws As IXLWorksheet = GetWorksheetByTodayDate(wb, filePath)
+                    If ws Is Nothing Then Continue For
+
+                    Dim headerRow As Integer = FindHeaderRow(ws)
+                    Dim loadColumn As Integer = FindColumn(ws.Row(headerRow), "Load #")
+
+                    ' The first row of each load, in sheet order, and the loads with an X order (AR).
+                    Dim firstRows As New Dictionary(Of String, Integer)
+                    Dim xDockLoads As New HashSet(Of String)
+                    For row As Integer = headerRow + 1 To ws.LastRowUsed().RowNumber()
+                        Dim loadNo As String = CleanNumber(ws.Cell(row, loadColumn).Value)
+                        If loadNo = "0" OrElse loadNo = "" Then Continue For
+                        If Not firstRows.ContainsKey(loadNo) Then firstRows.Add(loadNo, row)
+                        If ws.Cell(row, 44).GetString().Trim() = "X" Then xDockLoads.Add(loadNo)
+                    Next
+
+                    For Each loadRow In firstRows
+                        Dim r As Integer = loadRow.Value
+                        Dim deliveryDate As Date
+                        Dim dateText As String = If(ws.Cell(r, 1).TryGetValue(deliveryDate), deliveryDate.ToString("dd\/MM"), ws.Cell(r, 1).GetString())
+                        Dim line As String = "LOAD " & loadRow.Key.PadLeft(3) & " - " & carrier & " " & dateText
+                        If carrier = "INBOUND" Then
+                            line &= GetStatusInboundText(ws.Cell(r, 53).GetString(), ws.Cell(r, 46).GetString())
+                        Else
+                            line &= GetStatusText(ws.Cell(r, 48).GetString(), ws.Cell(r, 49).GetString(), ws.Cell(r, 50).GetString(),
+                                                  ws.Cell(r, 51).GetString(), ws.Cell(r, 52).GetString(), ws.Cell(r, 53).GetString(), ws.Cell(r, 46).GetString())
+                        End If
+                        If chkPickStatus.Checked AndAlso PickStatusByLoad.ContainsKey(loadRow.Key) Then
+                            line &= " - " & PickStatusByLoad(loadRow.Key)
+                        End If
+
+                        Dim index As Integer = lstLoadPlan.Items.Add(line)
+                        If xDockLoads.Contains(loadRow.Key) Then BoldIndexes.Add(index)
+                    Next
+                End Using
+            Catch ex As Exception
+                MessageBox.Show($"Error reading {Path.GetFileName(filePath)}: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
+        Next
+    End Sub
+
+    Private Sub lstLoadPlan_DrawItem(sender As Object, e As DrawItemEventArgs) Handles lstLoadPlan.DrawItem
+        If e.Index < 0 Then Return
+
+        ' Cross-dock loads (BoldIndexes) are drawn bold, in dark colours when Windows uses dark mode.
+        Dim dark As Boolean = IsDarkMode()
+        Dim selected As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
+        Dim backColor As Color = If(selected, SystemColors.Highlight, If(dark, Color.FromArgb(32, 32, 32), SystemColors.Window))
+        Dim foreColor As Color = If(selected, SystemColors.HighlightText, If(dark, Color.Gainsboro, SystemColors.WindowText))
+
+        Using brush As New SolidBrush(backColor)
+            e.Graphics.FillRectangle(brush, e.Bounds)
+        End Using
+        Using font As New Font(e.Font, If(BoldIndexes.Contains(e.Index), FontStyle.Bold, FontStyle.Regular))
+            TextRenderer.DrawText(e.Graphics, lstLoadPlan.Items(e.Index).ToString(), font, e.Bounds.Location, foreColor)
+        End Using
+        e.DrawFocusRectangle()
+    End Sub
+
+    Private Sub UpdateDockLabels()
+        ' Each dock's label lists the loads whose line carries "Dock n".
+        Dim dockLabels() As Label = {lblDock13, lblDock14, lblDock15, lblDock16, lblDock17, lblDock18}
+        For i As Integer = 0 To dockLabels.Length - 1
+            Dim dockText As String = "Dock " & (13 + i)
+            Dim loads As New List(Of String)
+            For Each item As Object In lstLoadPlan.Items
+                Dim parts = item.ToString().Split(New String() {" - "}, StringSplitOptions.None)
+                If parts.Any(Function(p) p.Trim() = dockText) Then
+                    loads.Add(parts(1).Trim().Split(" "c)(0) & " " & parts(0).Replace("LOAD ", "").Trim())
+                End If
+            Next
+            dockLabels(i).Text = String.Join(", ", loads)
+        Next
+    End Sub
+
+    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
     End Sub
 End Class

@@ -30,6 +30,69 @@ Partial Public Class frmDockFlow
         InitializeComponent()
     End Sub
 
+    Private Sub frmDockFlow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The licence code is checked exactly as entered; a wrong or empty one closes DockFlow.
+        Dim code As String = InputBox("Enter your licence code:", "DockFlow Licence")
+        If Not LicenceCodes.Contains(code) Then
+            MessageBox.Show("Invalid licence code. DockFlow will close.", "Licence", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Close()
+            Return
+        End If
+
+        RefreshAndReselectCurrentLoad()
+    End Sub
+
+    Private Sub RefreshPickStatusData()
+        ReadPickStatus("PickStatusFile")
+    End Sub
+
+    Private Sub RefreshPickStatusData2()
+        ReadPickStatus("PickStatusFile2")
+    End Sub
+
+    Private Sub RefreshPickStatusData3()
+        ReadPickStatus("PickStatusFile3")
+    End Sub
+
+    Private Sub ReadPickStatus(settingName As String)
+        ' The database is named by settingName in Settings.xml. A blank setting, a missing file or
+        ' a failed query is reported and the old pick status stays.
+        Dim settingsPath As String = IO.Path.Combine(Application.StartupPath, "Settings.xml")
+        PickStatusFilePath = ""
+        If IO.File.Exists(settingsPath) Then
+            Dim doc As New Xml.XmlDocument()
+            doc.Load(settingsPath)
+            PickStatusFilePath = GetNodeText(doc, settingName)
+        End If
+        If PickStatusFilePath = "" OrElse Not IO.File.Exists(PickStatusFilePath) Then
+            MessageBox.Show($"Pick status database not found ({settingName}):{vbCrLf}{PickStatusFilePath}", "File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+
+        Dim loading As New frmLoading()
+        loading.Show()
+        Try
+            loading.UpdateStatus("Querying database...")
+            Dim statusByLoad As New Dictionary(Of String, String)
+            Using conn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & PickStatusFilePath)
+                conn.Open()
+                Using cmd As New OleDbCommand("SELECT LoadNo, Status FROM PickStatus", conn)
+                    Using reader = cmd.ExecuteReader()
+                        While reader.Read()
+                            statusByLoad(CleanNumber(reader("LoadNo"))) = reader("Status").ToString().Trim()
+                        End While
+                    End Using
+                End Using
+            End Using
+            loading.UpdateStatus($"{statusByLoad.Count} loads read")
+            PickStatusByLoad = statusByLoad
+        Catch ex As Exception
+            MessageBox.Show("Error reading pick status: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            loading.Close()
+        End Try
+    End Sub
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.

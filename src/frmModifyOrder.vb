@@ -120,39 +120,4 @@ Public Class frmModifyOrder
         End Try
     End Function
 
-    Private Function FindHeaderRow(ws As IXLWorksheet) As Integer
-        ' Only the first 25 rows of column A are searched; 0 means no header was found.
-        For r = 1 To 25
-            Dim t As String = ws.Cell(r, 1).GetString()
-            If t.IndexOf("Del", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
-               t.IndexOf("Order", StringComparison.OrdinalIgnoreCase) >= 0 Then
-                Return r
-            End If
-        Next
-        Return 0
-    End Function
-
-    Private Function FindColumn(headerRow As IXLRow, text As String) As Integer
-        ' Substring match, case-insensitive, first hit wins. When nothing matches in 60 columns it
-        ' falls back to column 1.
-        For c = 1 To 60
-            Dim h As String = headerRow.Cell(c).GetString()
-            If h.IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0 Then
-                Return c
-            End If
-        Next
-        Return 1
-    End Function
-
-    ''' <summary>
-    ''' Null or blank gives "0". Otherwise only digits are kept, so "L-102" gives "102" and "abc"
-    ''' gives "".
-    ''' </summary>
-    Private Function CleanNumber(val As Object) As String
-        If val Is Nothing Then Return "0"
-        Dim s As String = val.ToString().Trim()
-        If s = "" Then Return "0"
-        Return New String(s.Where(AddressOf Char.IsDigit).ToArray())
-    End Function
-
 End Class

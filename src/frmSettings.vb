@@ -1,0 +1,73 @@
+Imports System.IO
+Imports System.Xml
+
+''' <summary>
+''' Edits the carriers' load files and the pick status databases in Settings.xml; Save writes them
+''' back and keeps every other element.
+''' </summary>
+Public Class frmSettings
+
+    Private settingsPath As String = Path.Combine(Application.StartupPath, "Settings.xml")
+    Private settingsDoc As XmlDocument
+
+    Private Sub frmSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If Not File.Exists(settingsPath) Then
+            MessageBox.Show("Settings.xml not found!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+
+        settingsDoc = New XmlDocument()
+        settingsDoc.Load(settingsPath)
+
+        ' One row a carrier (the children of <LoadFiles>), then the three pick status databases.
+        For Each node As XmlNode In settingsDoc.SelectNodes("//LoadFiles/*")
+            dgvSettings.Rows.Add(node.Name, node.InnerText.Trim())
+        Next
+        For Each name As String In {"PickStatusFile", "PickStatusFile2", "PickStatusFile3"}
+            dgvSettings.Rows.Add(name, GetNodeText(settingsDoc, name))
+        Next
+    End Sub
+
+    Private Sub btnCustomerDefaults_Click(sender As Object, e As EventArgs) Handles btnCustomerDefaults.Click
+        Using dlg As New frmCustomerDefaults()
+            ' The customer lists changed on disk: read the file again so Save keeps them.
+            If dlg.ShowDialog(Me) = DialogResult.OK Then settingsDoc.Load(settingsPath)
+        End Using
+    End Sub
+
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        If settingsDoc Is Nothing OrElse Not File.Exists(settingsPath) Then
+            MessageBox.Show("Settings.xml not found!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+
+        Try
+            For Each row As DataGridViewRow In dgvSettings.Rows
+                Dim node As XmlNode = settingsDoc.SelectSingleNode("//" & row.Cells(0).Value.ToString())
+                If node Is Nothing Then node = settingsDoc.DocumentElement.AppendChild(settingsDoc.CreateElement(row.Cells(0).Value.ToString()))
+                node.InnerText = Convert.ToString(row.Cells(1).Value).Trim()
+            Next
+
+            Dim xmlSettings As New XmlWriterSettings()
+            xmlSettings.Indent = True
+            xmlSettings.IndentChars = "  "
+            xmlSettings.NewLineChars = vbCrLf
+            xmlSettings.NewLineHandling = NewLineHandling.Replace
+
+            Using writer As XmlWriter = XmlWriter.Create(settingsPath, xmlSettings)
+                settingsDoc.Save(writer)
+            End Using
+
+            MessageBox.Show("Settings saved successfully!", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Application.OpenForms.OfType(Of frmDockFlow)().FirstOrDefault()?.RefreshLoadPlan()
+            Me.Close()
+
+        Catch ex As Exception
+            MessageBox.Show("Error saving settings: " & ex.Message, "Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+End Class
