@@ -42,7 +42,7 @@ Public Class frmLoadOrders
         Dim customer As String = item.SubItems(1).Text
         Dim palletType As String = item.SubItems(4).Text
         ' While the pallet type (AQ) is still blank, the customer defaults choose Skid and XDock.
-        Dim frm As New frmModifyOrder With {
+        Using frm As New frmModifyOrder With {
             .OrderNumber = item.Text,
             .LoadNumber = CurrentLoadNumber,
             .FilePath = CurrentExcelFilePath,
@@ -52,6 +52,7 @@ Public Class frmLoadOrders
             .isSkid = If(palletType = "", frmDockFlow.IsSkidCustomer(customer), palletType.Equals("Skid", StringComparison.OrdinalIgnoreCase)),
             .IsXDock = If(palletType = "", frmDockFlow.IsXDockCustomer(customer), item.SubItems(5).Text = "X")
         }
-        frm.ShowDialog(Me)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 End Class

@@ -5,6 +5,8 @@ Imports System.Reflection
 ''' </summary>
 Module Ui
 
+    Private depth As Integer
+
     ''' <summary>Raises the control's event (Click, DoubleClick, ...) through its own On method.</summary>
     Sub Raise(control As Object, eventName As String, Optional args As EventArgs = Nothing)
         control.GetType().GetMethod("On" & eventName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
@@ -13,28 +15,43 @@ Module Ui
 
     ''' <summary>
     ''' Runs action; each message box that opens meanwhile is closed and its text returned, and each other
-    ''' modal form is handed to answer (closed when there is none).
+    ''' modal form is handed to answer (closed when there is none). Only the innermost call answers; what
+    ''' answer throws is thrown again after action.
     ''' </summary>
     Function Dialogs(action As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
         Dim messages As New List(Of String)
-        Dim handled As New HashSet(Of Form)
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim failure As Exception = Nothing
+        depth += 1
+        Dim level As Integer = depth
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick,
                 Sub()
+                    If level <> depth Then Return
                     For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible AndAlso handled.Add(x)).ToList()
-                        If f.GetType().Name = "MessageBoxForm" Then
-                            messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                        Try
+                            If f.GetType().Name = "MessageBoxForm" Then
+                                messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                f.Close()
+                            ElseIf answer IsNot Nothing Then
+                                answer(f)
+                            Else
+                                f.Close()
+                            End If
+                        Catch ex As Exception
+                            failure = ex
                             f.Close()
-                        ElseIf answer IsNot Nothing Then
-                            answer(f)
-                        Else
-                            f.Close()
-                        End If
+                        End Try
                     Next
                 End Sub
             timer.Start()
-            action()
+            Try
+                action()
+            Finally
+                depth -= 1
+            End Try
         End Using
+        If failure IsNot Nothing Then Throw New Exception("A dialog's answer failed", failure)
         Return messages
     End Function
 
