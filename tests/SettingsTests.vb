@@ -17,14 +17,6 @@ Public Class SettingsTests
         End Using
     End Sub
 
-    ''' <summary>Answers an InputBox with text.</summary>
-    Private Shared Function Enter(text As String) As Action(Of Form)
-        Return Sub(box)
-                   box.Controls.OfType(Of TextBox)().Single().Text = text
-                   CType(box.AcceptButton, Button).PerformClick()
-               End Sub
-    End Function
-
     Private Shared Function SettingsNode(xpath As String) As XmlNode
         Dim doc As New XmlDocument()
         doc.Load(SettingsPath)

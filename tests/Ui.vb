@@ -55,4 +55,12 @@ Module Ui
         Return messages
     End Function
 
+    ''' <summary>Answers an InputBox with text.</summary>
+    Function Enter(text As String) As Action(Of Form)
+        Return Sub(box)
+                   box.Controls.OfType(Of TextBox)().Single().Text = text
+                   CType(box.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
 End Module

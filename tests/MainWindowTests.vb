@@ -1,4 +1,21 @@
-Public Class SingleRunTests
+Public Class MainWindowTests
+
+    <Fact>
+    Public Sub WrongLicenceCodeClosesTheProgram()
+        Dim main As New frmDockFlow()
+        Dim messages = Dialogs(Sub() main.Show(), Enter("WRONG"))
+
+        Assert.Equal({"Invalid licence code. DockFlow will close."}, messages)
+        Assert.True(main.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsItsBox()
+        Using main As New frmDockFlow()
+            Dim messages = Dialogs(Sub() Raise(main.mnuAbout, "Click"))
+            Assert.StartsWith("DockFlow" & vbCrLf, messages.Single())
+        End Using
+    End Sub
 
     <Fact>
     Public Sub SingleRunWritesInvoiceCsvAndRefusesMissingOrder()
