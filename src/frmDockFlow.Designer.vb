@@ -65,7 +65,7 @@ Partial Class frmDockFlow
         MenuStrip1.Items.AddRange(New ToolStripItem() {mnuSettings, PasteDailyUpdateToolStripMenuItem, mnuAbout})
         MenuStrip1.Location = New Point(0, 0)
         MenuStrip1.Name = "MenuStrip1"
-        MenuStrip1.Size = New Size(1000, 24)
+        MenuStrip1.Size = New Size(1180, 24)
         MenuStrip1.TabIndex = 0
         mnuSettings.Name = "mnuSettings"
         mnuSettings.Text = "Settings"
@@ -82,7 +82,7 @@ Partial Class frmDockFlow
         TabControl1.Location = New Point(0, 24)
         TabControl1.Name = "TabControl1"
         TabControl1.SelectedIndex = 0
-        TabControl1.Size = New Size(1000, 596)
+        TabControl1.Size = New Size(1180, 596)
         TabControl1.TabIndex = 1
         ' 
         ' tabLoadPlan
@@ -102,7 +102,7 @@ Partial Class frmDockFlow
         lstLoadPlan.ItemHeight = 18
         lstLoadPlan.Location = New Point(6, 6)
         lstLoadPlan.Name = "lstLoadPlan"
-        lstLoadPlan.Size = New Size(770, 556)
+        lstLoadPlan.Size = New Size(950, 556)
         lstLoadPlan.TabIndex = 0
         ' 
         ' status buttons
@@ -115,7 +115,7 @@ Partial Class frmDockFlow
         Dim statusButtons() As Button = {btnInvoiced, btnConsign, btnLabeled, btnManifested, btnLoscam}
         For i As Integer = 0 To statusButtons.Length - 1
             statusButtons(i).Anchor = AnchorStyles.Top Or AnchorStyles.Right
-            statusButtons(i).Location = New Point(786, 6 + i * 34)
+            statusButtons(i).Location = New Point(966, 6 + i * 34)
             statusButtons(i).Size = New Size(110, 30)
         Next
         ' 
@@ -127,18 +127,18 @@ Partial Class frmDockFlow
             dockButtons(i).Name = "btn" & (13 + i)
             dockButtons(i).Text = CStr(13 + i)
             dockButtons(i).Anchor = AnchorStyles.Top Or AnchorStyles.Right
-            dockButtons(i).Location = New Point(786, 180 + i * 34)
+            dockButtons(i).Location = New Point(966, 180 + i * 34)
             dockButtons(i).Size = New Size(50, 30)
             dockLabels(i).Name = "lblDock" & (13 + i)
             dockLabels(i).Anchor = AnchorStyles.Top Or AnchorStyles.Right
-            dockLabels(i).Location = New Point(840, 186 + i * 34)
+            dockLabels(i).Location = New Point(1020, 186 + i * 34)
             dockLabels(i).Size = New Size(150, 20)
         Next
         ' 
         ' chkPickStatus, refresh buttons and btnModify
         ' 
         chkPickStatus.Anchor = AnchorStyles.Top Or AnchorStyles.Right
-        chkPickStatus.Location = New Point(786, 390)
+        chkPickStatus.Location = New Point(966, 390)
         chkPickStatus.Name = "chkPickStatus"
         chkPickStatus.Size = New Size(200, 24)
         chkPickStatus.Text = "Show Pick Status"
@@ -149,7 +149,7 @@ Partial Class frmDockFlow
         Dim lowerButtons() As Button = {btnRefresh, btnRefresh2, btnRefresh3, btnModify}
         For i As Integer = 0 To lowerButtons.Length - 1
             lowerButtons(i).Anchor = AnchorStyles.Top Or AnchorStyles.Right
-            lowerButtons(i).Location = New Point(786, 420 + i * 34)
+            lowerButtons(i).Location = New Point(966, 420 + i * 34)
             lowerButtons(i).Size = New Size(110, 30)
         Next
         ' 
@@ -207,7 +207,7 @@ Partial Class frmDockFlow
         ' 
         AutoScaleDimensions = New SizeF(7F, 15F)
         AutoScaleMode = AutoScaleMode.Font
-        ClientSize = New Size(1000, 620)
+        ClientSize = New Size(1180, 620)
         Controls.Add(TabControl1)
         Controls.Add(MenuStrip1)
         MainMenuStrip = MenuStrip1

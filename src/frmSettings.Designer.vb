@@ -58,9 +58,9 @@ Partial Class frmSettings
         ' btnCustomerDefaults
         ' 
         btnCustomerDefaults.Font = New Font("Segoe UI Semibold", 12F, FontStyle.Bold)
-        btnCustomerDefaults.Location = New Point(290, 275)
+        btnCustomerDefaults.Location = New Point(265, 275)
         btnCustomerDefaults.Name = "btnCustomerDefaults"
-        btnCustomerDefaults.Size = New Size(170, 31)
+        btnCustomerDefaults.Size = New Size(200, 31)
         btnCustomerDefaults.TabIndex = 1
         btnCustomerDefaults.Text = "Customer Defaults"
         btnCustomerDefaults.UseVisualStyleBackColor = True
