@@ -25,6 +25,22 @@ Public Module LoadFileHelpers
         Return If(node Is Nothing, "", node.InnerText.Trim())
     End Function
 
+    ''' <summary>
+    ''' Writes doc to Settings.xml, as frmCustomerDefaults and frmSettings save it.
+    ''' </summary>
+    Public Sub SaveSettingsFile(doc As XmlDocument, settingsPath As String)
+        Dim xmlSettings As New XmlWriterSettings()
+        xmlSettings.Indent = True
+        xmlSettings.IndentChars = "  "
+        xmlSettings.NewLineChars = vbCrLf
+        xmlSettings.NewLineHandling = NewLineHandling.Replace
+
+        ' Overwrites the whole file, indented with two spaces and CRLF line breaks.
+        Using writer As XmlWriter = XmlWriter.Create(settingsPath, xmlSettings)
+            doc.Save(writer)
+        End Using
+    End Sub
+
     Public Function FindHeaderRow(ws As IXLWorksheet) As Integer
         ' Only the first 25 rows of column A are searched; 0 means no header was found.
         For r = 1 To 25

@@ -135,16 +135,7 @@ Public Class frmCustomerDefaults
             Next
             root.AppendChild(newSkidNode)
 
-            Dim xmlSettings As New XmlWriterSettings()
-            xmlSettings.Indent = True
-            xmlSettings.IndentChars = "  "
-            xmlSettings.NewLineChars = vbCrLf
-            xmlSettings.NewLineHandling = NewLineHandling.Replace
-
-            ' Overwrites the whole file, indented with two spaces and CRLF line breaks.
-            Using writer As XmlWriter = XmlWriter.Create(settingsPath, xmlSettings)
-                doc.Save(writer)
-            End Using
+            SaveSettingsFile(doc, settingsPath)
 
             MessageBox.Show("Customer defaults saved successfully!", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' OK tells the caller the file changed.

@@ -48,15 +48,7 @@ Public Class frmSettings
                 node.InnerText = Convert.ToString(row.Cells(1).Value).Trim()
             Next
 
-            Dim xmlSettings As New XmlWriterSettings()
-            xmlSettings.Indent = True
-            xmlSettings.IndentChars = "  "
-            xmlSettings.NewLineChars = vbCrLf
-            xmlSettings.NewLineHandling = NewLineHandling.Replace
-
-            Using writer As XmlWriter = XmlWriter.Create(settingsPath, xmlSettings)
-                settingsDoc.Save(writer)
-            End Using
+            SaveSettingsFile(settingsDoc, settingsPath)
 
             MessageBox.Show("Settings saved successfully!", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Application.OpenForms.OfType(Of frmDockFlow)().FirstOrDefault()?.RefreshLoadPlan()
