@@ -43,8 +43,9 @@ Public Class frmSettings
 
         Try
             For Each row As DataGridViewRow In dgvSettings.Rows
-                Dim node As XmlNode = settingsDoc.SelectSingleNode("//" & row.Cells(0).Value.ToString())
-                If node Is Nothing Then node = settingsDoc.DocumentElement.AppendChild(settingsDoc.CreateElement(row.Cells(0).Value.ToString()))
+                Dim name As String = row.Cells(0).Value.ToString()
+                Dim node As XmlNode = settingsDoc.SelectSingleNode("//" & name)
+                If node Is Nothing Then node = settingsDoc.DocumentElement.AppendChild(settingsDoc.CreateElement(name))
                 node.InnerText = Convert.ToString(row.Cells(1).Value).Trim()
             Next
 
