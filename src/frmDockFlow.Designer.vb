@@ -87,6 +87,8 @@ Partial Class frmDockFlow
         ' 
         ' tabLoadPlan
         ' 
+        tabLoadPlan.Location = New Point(4, 24)
+        tabLoadPlan.Size = New Size(1172, 568)
         tabLoadPlan.Controls.AddRange(New Control() {lstLoadPlan, btnInvoiced, btnConsign, btnLabeled, btnManifested, btnLoscam,
             btn13, btn14, btn15, btn16, btn17, btn18, lblDock13, lblDock14, lblDock15, lblDock16, lblDock17, lblDock18,
             chkPickStatus, btnRefresh, btnRefresh2, btnRefresh3, btnModify})
@@ -155,6 +157,8 @@ Partial Class frmDockFlow
         ' 
         ' tabSingleRun
         ' 
+        tabSingleRun.Location = New Point(4, 24)
+        tabSingleRun.Size = New Size(1172, 568)
         tabSingleRun.Controls.AddRange(New Control() {Label1, txtOrder, Label2, txtPallet, Label3, txtLift, grpCarrier, grpPalletType, chkXDock, btnSingleRun})
         tabSingleRun.Name = "tabSingleRun"
         tabSingleRun.Text = "Single Run"

@@ -27,6 +27,9 @@ Public Class LoadPlanTests
             Assert.Equal({0}, DirectCast(GetType(frmDockFlow).GetField("BoldIndexes", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(main), HashSet(Of Integer)))
             ' TGE has no sheet for today: a warning names its file; a blank or missing file says nothing.
             Assert.Equal({$"No sheet for today ({Date.Today:dd.MM}) in TGE.xlsx."}, messages)
+            ' Once the tab control has laid out its pages, every Load Plan control lies inside its page.
+            main.TabControl1.CreateControl()
+            Assert.All(main.tabLoadPlan.Controls.Cast(Of Control)(), Sub(c) Assert.True(main.tabLoadPlan.ClientRectangle.Contains(c.Bounds), c.Text))
         End Using
     End Sub
 
