@@ -53,17 +53,18 @@ Public Class frmModifyOrder
                 Dim lastRow As Integer = ws.LastRowUsed().RowNumber()
 
                 For r As Integer = 1 To lastRow
-                    Dim loadCell = ws.Cell(r, FindColumn(ws.Row(1), "Load #"))
+                    Dim loadCell = ws.Cell(r, FindColumn(ws.Row(FindHeaderRow(ws)), "Load #"))
+                    Dim currLoad As String
                     If loadCell.IsMerged() AndAlso loadCell.MergedRange() IsNot Nothing Then
-                        Dim currLoad = CleanNumber(loadCell.MergedRange().FirstCell().Value)
+                        currLoad = CleanNumber(loadCell.MergedRange().FirstCell().Value)
                     Else
-                        Dim currLoad = CleanNumber(loadCell.Value)
+                        currLoad = CleanNumber(loadCell.Value)
                     End If
                     ' Match OrderNumber
                     Dim currOrder = ws.Cell(r, 40).GetString().Trim()
-                    ' Matching is exact and case-sensitive after trimming the cell. Only the first
-                    ' matching row is changed; later duplicates stay as they were.
-                    If currOrder = OrderNumber Then
+                    ' Matching is exact and case-sensitive after trimming the cell, on the order and
+                    ' its load. Only the first matching row is changed; later duplicates stay as they were.
+                    If currOrder = OrderNumber AndAlso currLoad = LoadNumber Then
                         ' Rewriting the order number drops any spaces the cell had around it.
                         ws.Cell(r, 40).Value = OrderNumber
                         ws.Cell(r, 41).Value = newPallets

@@ -34,7 +34,9 @@ Public Class OrderTests
 
     <Fact>
     Public Sub SavingModifyOrderWritesTheRowAndRefreshesTheOrders()
-        Dim express = MakeLoadFile("EXPRESS", {"J=12|AN=5001|C=Harborline|AO=4|AP=2|AQ=Loscam", "J=12|AN=5002|C=Fresmart|AO=1|AP=1|AQ=Skid|AR=X"})
+        ' Order 5002 also stands under load 7, above load 12's row; only load 12's row may change.
+        Dim express = MakeLoadFile("EXPRESS", {"J=12|AN=5001|C=Harborline|AO=4|AP=2|AQ=Loscam", "J=7|AN=5002|C=Fresmart|AO=1|AP=1|AQ=Skid|AR=X",
+                                               "J=12|AN=5002|C=Fresmart|AO=1|AP=1|AQ=Skid|AR=X"})
         Dim saved As List(Of String) = Nothing
         Dim listed As String() = Nothing
         OpenFirstLoad(express, Sub(orders)
@@ -52,7 +54,8 @@ Public Class OrderTests
                                End Sub)
 
         Assert.Equal({"Order updated successfully!"}, saved)
-        Assert.Equal({"5002", "6", "3", "Loscam", ""}, {"AN3", "AO3", "AP3", "AQ3", "AR3"}.Select(Function(a) Cell(express, a)))
+        Assert.Equal({"5002", "6", "3", "Loscam", ""}, {"AN4", "AO4", "AP4", "AQ4", "AR4"}.Select(Function(a) Cell(express, a)))
+        Assert.Equal({"1", "Skid", "X"}, {"AO3", "AQ3", "AR3"}.Select(Function(a) Cell(express, a)))
         Assert.Equal({"5001,Harborline,4,2,Loscam,", "5002,Fresmart,6,3,Loscam,"}, listed)
     End Sub
 
