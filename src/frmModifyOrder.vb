@@ -51,9 +51,10 @@ Public Class frmModifyOrder
 
                 Dim orderUpdated As Boolean = False
                 Dim lastRow As Integer = ws.LastRowUsed().RowNumber()
+                Dim loadColumn As Integer = FindColumn(ws.Row(FindHeaderRow(ws)), "Load #")
 
                 For r As Integer = 1 To lastRow
-                    Dim loadCell = ws.Cell(r, FindColumn(ws.Row(FindHeaderRow(ws)), "Load #"))
+                    Dim loadCell = ws.Cell(r, loadColumn)
                     Dim currLoad As String
                     If loadCell.IsMerged() AndAlso loadCell.MergedRange() IsNot Nothing Then
                         currLoad = CleanNumber(loadCell.MergedRange().FirstCell().Value)
