@@ -23,7 +23,7 @@ Partial Class frmLoading
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         lblStatus = New Label()
-        ToolStripStatusLabel1 = New ToolStrip()
+        ToolStrip1 = New ToolStrip()
         SuspendLayout()
         ' 
         ' lblStatus
@@ -35,20 +35,20 @@ Partial Class frmLoading
         lblStatus.TabIndex = 0
         lblStatus.Text = "Label1"
         ' 
-        ' ToolStripStatusLabel1
+        ' ToolStrip1
         ' 
-        ToolStripStatusLabel1.Location = New Point(0, 0)
-        ToolStripStatusLabel1.Name = "ToolStripStatusLabel1"
-        ToolStripStatusLabel1.Size = New Size(800, 25)
-        ToolStripStatusLabel1.TabIndex = 1
-        ToolStripStatusLabel1.Text = "ToolStrip1"
+        ToolStrip1.Location = New Point(0, 0)
+        ToolStrip1.Name = "ToolStrip1"
+        ToolStrip1.Size = New Size(800, 25)
+        ToolStrip1.TabIndex = 1
+        ToolStrip1.Text = "ToolStrip1"
         ' 
         ' frmLoading
         ' 
         AutoScaleDimensions = New SizeF(7F, 15F)
         AutoScaleMode = AutoScaleMode.Font
         ClientSize = New Size(800, 450)
-        Controls.Add(ToolStripStatusLabel1)
+        Controls.Add(ToolStrip1)
         Controls.Add(lblStatus)
         Name = "frmLoading"
         Text = "frmLoading"
@@ -57,5 +57,5 @@ Partial Class frmLoading
     End Sub
 
     Friend WithEvents lblStatus As Label
-    Friend WithEvents ToolStripStatusLabel1 As ToolStrip
+    Friend WithEvents ToolStrip1 As ToolStrip
 End Class
