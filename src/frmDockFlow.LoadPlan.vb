@@ -689,7 +689,7 @@ Partial Public Class frmDockFlow
         End Try
     End Sub
 
-    Private Sub btnRefresh2_Click_1(sender As Object, e As EventArgs) Handles btnRefresh2.Click
+    Private Sub btnRefresh2_Click(sender As Object, e As EventArgs) Handles btnRefresh2.Click
         Me.Cursor = Cursors.WaitCursor
         Try
             chkPickStatus.Checked = True

@@ -49,7 +49,7 @@ Public Class frmLoadOrders
             .CustomerName = customer,
             .PalletCount = CInt(Val(item.SubItems(2).Text)),
             .LiftCount = CInt(Val(item.SubItems(3).Text)),
-            .isSkid = If(palletType = "", frmDockFlow.IsSkidCustomer(customer), palletType.Equals("Skid", StringComparison.OrdinalIgnoreCase)),
+            .IsSkid = If(palletType = "", frmDockFlow.IsSkidCustomer(customer), palletType.Equals("Skid", StringComparison.OrdinalIgnoreCase)),
             .IsXDock = If(palletType = "", frmDockFlow.IsXDockCustomer(customer), item.SubItems(5).Text = "X")
         }
             frm.ShowDialog(Me)

@@ -8,7 +8,7 @@ Public Class frmModifyOrder
     Public Property CustomerName As String = ""
     Public Property PalletCount As Integer = 0
     Public Property LiftCount As Integer = 0
-    Public Property isSkid As Boolean = False
+    Public Property IsSkid As Boolean = False
     Public Property IsXDock As Boolean = False
 
     Private Sub frmModifyOrder_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -16,8 +16,8 @@ Public Class frmModifyOrder
         lblOrderNum.Text = OrderNumber
         txtPallet.Text = PalletCount.ToString()
         txtLift.Text = LiftCount.ToString()
-        rbLoscam.Checked = Not isSkid
-        rbSkid.Checked = isSkid
+        rbLoscam.Checked = Not IsSkid
+        rbSkid.Checked = IsSkid
         chkXDock.Checked = IsXDock
         Me.Text = "Modify Order - " & OrderNumber
     End Sub
