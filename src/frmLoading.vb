@@ -56,8 +56,8 @@ Public Class frmLoading
         progressBar.MarqueeAnimationSpeed = 30
         progressBar.Width = 350
         progressBar.Height = 25
-        ' Centres the bar in the 400-pixel form: (400 - 350) / 2 = 25.
-        progressBar.Left = (400 - 350) / 2
+        ' Centres the bar in the form.
+        progressBar.Left = (Width - progressBar.Width) / 2
         progressBar.Top = 100
         panel.Controls.Add(progressBar)
     End Sub
