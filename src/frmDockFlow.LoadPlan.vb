@@ -149,7 +149,7 @@ Partial Public Class frmDockFlow
             Dim c As Char = col(i)
 
             ' Validate A–Z only
-            If "A" > CStr(c) OrElse CStr(c) > "Z" Then Return 0
+            If c < "A"c OrElse c > "Z"c Then Return 0
 
             ' Base-26 with no zero digit: "AT" gives 1*26 + 20 = 46 and "AZ" gives 1*26 + 26 = 52.
             ' Any character outside A–Z makes the whole name invalid and returns 0.
@@ -304,11 +304,7 @@ Partial Public Class frmDockFlow
             Return (Nothing, Nothing, Nothing)
         End Try
 
-        ' Key used for the XML lookup
-        Dim xmlKey As String = carrier
-        If carrier = "INBOUND" Then xmlKey = "INBOUND"
-
-        Dim filePath As String = GetNodeText(doc, xmlKey)
+        Dim filePath As String = GetNodeText(doc, carrier)
 
         If String.IsNullOrWhiteSpace(filePath) OrElse Not File.Exists(filePath) Then
             MessageBox.Show($"Load file not found or invalid:{vbCrLf}{filePath}", "File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -337,10 +333,9 @@ Partial Public Class frmDockFlow
         Dim originalText As String = lstLoadPlan.Items(lstIndex).ToString().Trim()
 
         ' 3. Remove the load header part (e.g., "LOAD 254 -")
-        Dim headerPrefix As String = loadPrefix
         ' Cutting by the prefix length holds because the StartsWith test above matched this same
         ' prefix, differing at most in letter case.
-        Dim restOfText As String = originalText.Substring(headerPrefix.Length).Trim()
+        Dim restOfText As String = originalText.Substring(loadPrefix.Length).Trim()
 
         ' 4. Split remaining parts by " - "
         Dim parts = restOfText.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)
@@ -369,7 +364,7 @@ Partial Public Class frmDockFlow
         End If
 
         ' 9. Rebuild the final text: "LOAD 254 - EXPRESS 15/03 - ... - Despatched - Dock 14"
-        Dim newText As String = headerPrefix & " " & String.Join(" - ", statusList)
+        Dim newText As String = loadPrefix & " " & String.Join(" - ", statusList)
 
         ' 10. Update the ListBox item
         lstLoadPlan.Items(lstIndex) = newText

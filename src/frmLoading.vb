@@ -69,7 +69,7 @@ Public Class frmLoading
     Public Sub UpdateStatus(status As String)
         ' The label is found by name in the first Panel, so the panel must stay the form's first
         ' Panel and the label must keep its Name.
-        CType(Me.Controls.OfType(Of Panel)().First().Controls("lblStatus"), Label).Text = status
+        Me.Controls.OfType(Of Panel)().First().Controls("lblStatus").Text = status
         ' Lets the new text and the marquee repaint while the caller keeps this thread busy
         ' loading.
         Application.DoEvents()
